@@ -315,21 +315,6 @@ namespace WelvoDex
 	}
 
 	/// <summary>
-	/// These delegates are hidden from COM and used only on the .NET side to wire up the event
-	/// interface's handlers.
-	/// </summary>
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
-	[ComVisible(false)]
-	public delegate void _INetISignalEvents_OnAllocSignalReadyEventHandler([In] int nSigNum);
-
-	[ComVisible(false), TypeLibType(TypeLibTypeFlags.FHidden)]
-	public delegate void _INetISignalEvents_OnProjectMsgEventHandler([In] int nParam1, [In] int nParam2);
-
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
-	[ComVisible(false)]
-	public delegate void _INetISignalEvents_OnUpdateSignalEventHandler([In] int nSigNum);
-
-	/// <summary>
 	/// This is a separate dispatch interface from the signal events, so DispId 1 here means
 	/// OnUpdateStatus, not OnUpdateSignal.
 	/// </summary>
@@ -342,10 +327,6 @@ namespace WelvoDex
 		[MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig, MethodCodeType = MethodCodeType.Runtime), DispId(1)]
 		void OnUpdateStatus([In] int nRunStatus);
 	}
-
-	[ComVisible(false)]
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
-	public delegate void _INetIStatusEvents_OnUpdateStatusEventHandler([In] int nRunStatus);
 
 	/// <summary>
 	/// The DispIds here do not line up with _INetISignalEvents: 3 is OnUpdateStatus here but

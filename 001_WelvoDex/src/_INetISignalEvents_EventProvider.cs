@@ -75,7 +75,7 @@ namespace WelvoDex
 						// released only when the last sink of any kind goes.
 						if (count == 1)
 						{
-							Marshal.ReleaseComObject(m_ConnectionPoint);
+							EventProviders.Release(m_ConnectionPoint);
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}
@@ -131,7 +131,7 @@ namespace WelvoDex
 						m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 						if (count == 1)
 						{
-							Marshal.ReleaseComObject(m_ConnectionPoint);
+							EventProviders.Release(m_ConnectionPoint);
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}
@@ -186,7 +186,7 @@ namespace WelvoDex
 						m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 						if (count == 1)
 						{
-							Marshal.ReleaseComObject(m_ConnectionPoint);
+							EventProviders.Release(m_ConnectionPoint);
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}

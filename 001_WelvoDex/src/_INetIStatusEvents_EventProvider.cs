@@ -79,7 +79,7 @@ namespace WelvoDex
 						// calls Init again.
 						if (count == 1)
 						{
-							Marshal.ReleaseComObject(m_ConnectionPoint);
+							EventProviders.Release(m_ConnectionPoint);
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}
