@@ -285,12 +285,14 @@ Friend Class frmParams
 	End Sub
 	
 	Private Sub cmbCoupling_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbCoupling.SelectedIndexChanged
+		If cmbCoupling.SelectedIndex < 0 Then Exit Sub
 		With frmMain.DefInstance.ME4R.Input
 			.Coupling(cmbInput.SelectedIndex + 1) = cmbCoupling.Text
 		End With
 	End Sub
 	
 	Private Sub cmbRange_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbRange.SelectedIndexChanged
+		If cmbRange.SelectedIndex < 0 Then Exit Sub
 		With frmMain.DefInstance.ME4R.Input
 			.Range(cmbInput.SelectedIndex + 1) = CDbl(cmbRange.Text)
 		End With
