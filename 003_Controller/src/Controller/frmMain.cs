@@ -88,7 +88,7 @@ namespace Controller
         public string HardwareCode { get { return strHardwareCode; } set { strHardwareCode = value; } }
         
 
-        WelvoDex.ENUM_PRJMODE ePrjType = WelvoDex.ENUM_PRJMODE.MARKER_ONLY;
+        WelvoDex.ENUM_PRJMODE ePrjType = WelvoDex.ENUM_PRJMODE.RT_MPS_NONE;
 
 		private AxWelvoDex.AxNetICmd axNetICmd;
 		private AxWelvoDex.AxNetISignal axNetISignal;
@@ -119,7 +119,7 @@ namespace Controller
         private string strWebUserName;
         private string strWebUserPassword;
 
-        private WelvoDex.APP_TYPE _eAppType = WelvoDex.APP_TYPE.RT_PRO;
+        private WelvoDex.APP_TYPE _eAppType = WelvoDex.APP_TYPE.APP_RTPRO;
         #endregion
 
 		private System.Windows.Forms.Label label1;
@@ -161,7 +161,7 @@ namespace Controller
             // reported to the form.
             ControllerCtrlWrap.OnNotify += new Controller.Notify(OnWrapNotify);
             ControllerCtrlWrap.RemotingMessageHandle =
-                new RemotingServer.PostMessageHandle(myCallback.SubmissionCallback);
+                new RemotingServer.PostMessageHandle(Remoting_OnWebServicePostMessage);
             myCallback.mainForm = this;
             
             UpdataFormUI();
@@ -250,7 +250,7 @@ namespace Controller
                 HardwareSN = axNetICmd.GetHardwareSN();
                 HardwareType = GetHardwareType(axNetICmd.GetHardwareType());
 
-                if (eAppType == APP_TYPE.RT_PRO)                    
+                if (eAppType == APP_TYPE.APP_RTPRO)                    
                     SoftwareType = "RTPRO";                    
                 else SoftwareType = "VCS";
 
@@ -492,7 +492,7 @@ namespace Controller
         public string GetRemotingManagerUrlFromWebServiceURL(string url)
         {
             System.Xml.XmlElement el;
-            el = appSettingMgr.GetSingleElement("//configuration/System.runtime.Remoting/application/client/wellknown");
+            el = appSettingMgr.GetSingleElement("//configuration/system.runtime.remoting/application/client/wellknown");
             if (el == null)
                 return null;
             string strRmtManagerURL = el.GetAttribute("url");
@@ -521,7 +521,7 @@ namespace Controller
         public void SaveRemotingManagerUrl(bool bImmediately)
         {
             System.Xml.XmlElement el;
-            el = appSettingMgr.GetSingleElement("//configuration/System.runtime.Remoting/application/client/wellknown");
+            el = appSettingMgr.GetSingleElement("//configuration/system.runtime.remoting/application/client/wellknown");
             if (el == null)
                 return;
             string strRmtManagerURL = el.GetAttribute("url");
@@ -537,7 +537,7 @@ namespace Controller
 
         public void DebugInitParams()
         {
-            eAppType = WelvoDex.APP_TYPE.RT_PRO;
+            eAppType = WelvoDex.APP_TYPE.APP_RTPRO;
             int nWindowsHandle = 0;
             winMsgSender.PrjWinHandle = new System.IntPtr(nWindowsHandle);
             PortNumber = 72907607;
@@ -558,9 +558,9 @@ namespace Controller
             if (args.Length >= 1)
             {
                 if (args[0] == "RTPro")
-                    eAppType = WelvoDex.APP_TYPE.RT_PRO;
+                    eAppType = WelvoDex.APP_TYPE.APP_RTPRO;
                 else if (args[0] == "VCS")      
-                    eAppType = WelvoDex.APP_TYPE.VCS;
+                    eAppType = WelvoDex.APP_TYPE.APP_VCS;
             }
 
             if (args.Length >= 2)
@@ -789,6 +789,7 @@ namespace Controller
 			this.AutoScaleBaseSize = new System.Drawing.Size(6, 15);
 			this.ClientSize = new System.Drawing.Size(384, 73);
 			this.ControlBox = false;
+			this.Menu = this.mainMenu1;
 			this.Controls.Add(this.bynCancel);
 			this.Controls.Add(this.progressBar1);
 			this.Controls.Add(this.label1);
@@ -1084,10 +1085,10 @@ namespace Controller
             if (strWebUserName == null)
 				strWebUserName = "Test";
 
-            eAppType = APP_TYPE.RT_PRO;
+            eAppType = APP_TYPE.APP_RTPRO;
             string strAppType = appSettingMgr.GetValue("AppType");
 			if (strAppType == "VCS")
-                eAppType = APP_TYPE.VCS;
+                eAppType = APP_TYPE.APP_VCS;
 
 		}
 
@@ -1108,9 +1109,9 @@ namespace Controller
 			{
 				SaveConfig("WebServiceURL", strWebURL);
 				SaveConfig("AppIP", strDacSvr);
-                if (eAppType == APP_TYPE.RT_PRO)
+                if (eAppType == APP_TYPE.APP_RTPRO)
                     SaveConfig("AppType", "RTPRO");
-                else if (eAppType == APP_TYPE.VCS)
+                else if (eAppType == APP_TYPE.APP_VCS)
                     SaveConfig("AppType", "VCS");
                 SaveConfig("WebUserName", strWebUserName);
 				SaveRemotingManagerUrl(false);

@@ -2,6 +2,36 @@ namespace Controller.WebControlService {
     #pragma warning disable 1591
     
     /// <summary>
+    /// The web service's client proxy. Login returns the session key; the calls after it carry
+    /// the key in the AuthSoapHeader.
+    /// </summary>
+    [System.Web.Services.WebServiceBindingAttribute(Name="WebControlServiceSoap", Namespace="http://tempuri.org/")]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(MarshalByRefObject))]
+    public class WebControlService : System.Web.Services.Protocols.SoapHttpClientProtocol {
+        
+        public AuthSoapHeader AuthSoapHeaderValue;
+        
+        public WebControlService(string url) {
+            this.Url = url;
+        }
+        
+        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/Login", RequestNamespace="http://tempuri.org/", ResponseNamespace="http://tempuri.org/", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
+        public SessionKey Login(ControllerObject controller, string softwareCode, string hardwareCode) {
+            object[] results = this.Invoke("Login", new object[] {
+                        controller,
+                        softwareCode,
+                        hardwareCode});
+            return ((SessionKey)(results[0]));
+        }
+        
+        [System.Web.Services.Protocols.SoapHeaderAttribute("AuthSoapHeaderValue")]
+        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/Logout", RequestNamespace="http://tempuri.org/", ResponseNamespace="http://tempuri.org/", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
+        public void Logout() {
+            this.Invoke("Logout", new object[0]);
+        }
+    }
+    
+    /// <summary>
     /// Sent as a SOAP header alongside service calls; the XML root namespace must match the
     /// service's or the header is not recognised.
     /// </summary>
