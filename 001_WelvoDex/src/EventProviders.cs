@@ -1,5 +1,6 @@
 namespace WelvoDex
 {
+	using System;
 	using System.Collections;
 	using System.Runtime.InteropServices;
 	using System.Threading;
@@ -12,21 +13,7 @@ namespace WelvoDex
 	{
 		public void Finalize()
 		{
-			Monitor.Enter(this);
-			try
-			{
-				if (m_ConnectionPoint == null)
-					return;
-				foreach (_INetICmdEvents_SinkHelper sinkHelper in m_aEventSinkHelpers)
-					m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-				EventProviders.Release(m_ConnectionPoint);
-				m_ConnectionPoint = null;
-				m_aEventSinkHelpers = null;
-			}
-			finally
-			{
-				Monitor.Exit(this);
-			}
+			EventProviders.UnadviseAll(this, ref m_ConnectionPoint, ref m_aEventSinkHelpers, sinkHelper => ((_INetICmdEvents_SinkHelper)sinkHelper).m_dwCookie);
 		}
 	}
 
@@ -52,21 +39,7 @@ namespace WelvoDex
 
 		public void Finalize()
 		{
-			Monitor.Enter(this);
-			try
-			{
-				if (m_ConnectionPoint == null)
-					return;
-				foreach (_INetISignalEvents_SinkHelper sinkHelper in m_aEventSinkHelpers)
-					m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-				EventProviders.Release(m_ConnectionPoint);
-				m_ConnectionPoint = null;
-				m_aEventSinkHelpers = null;
-			}
-			finally
-			{
-				Monitor.Exit(this);
-			}
+			EventProviders.UnadviseAll(this, ref m_ConnectionPoint, ref m_aEventSinkHelpers, sinkHelper => ((_INetISignalEvents_SinkHelper)sinkHelper).m_dwCookie);
 		}
 	}
 
@@ -80,26 +53,35 @@ namespace WelvoDex
 
 		public void Finalize()
 		{
-			Monitor.Enter(this);
-			try
-			{
-				if (m_ConnectionPoint == null)
-					return;
-				foreach (_INetIStatusEvents_SinkHelper sinkHelper in m_aEventSinkHelpers)
-					m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-				EventProviders.Release(m_ConnectionPoint);
-				m_ConnectionPoint = null;
-				m_aEventSinkHelpers = null;
-			}
-			finally
-			{
-				Monitor.Exit(this);
-			}
+			EventProviders.UnadviseAll(this, ref m_ConnectionPoint, ref m_aEventSinkHelpers, sinkHelper => ((_INetIStatusEvents_SinkHelper)sinkHelper).m_dwCookie);
 		}
 	}
 
 	internal static class EventProviders
 	{
+		/// <summary>
+		/// Under the provider's lock, unadvises every sink still held and releases the
+		/// connection point; nothing to do once it is released.
+		/// </summary>
+		internal static void UnadviseAll(object provider, ref UCOMIConnectionPoint connectionPoint, ref ArrayList sinkHelpers, Converter<object, int> cookie)
+		{
+			Monitor.Enter(provider);
+			try
+			{
+				if (connectionPoint == null)
+					return;
+				foreach (object sinkHelper in sinkHelpers)
+					connectionPoint.Unadvise(cookie(sinkHelper));
+				Release(connectionPoint);
+				connectionPoint = null;
+				sinkHelpers = null;
+			}
+			finally
+			{
+				Monitor.Exit(provider);
+			}
+		}
+
 		/// <summary>
 		/// Releases a connection point that is a COM object; a managed one is only let go.
 		/// </summary>
