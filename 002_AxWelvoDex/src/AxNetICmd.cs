@@ -27,6 +27,7 @@ namespace AxWelvoDex
         /// </summary>
         public virtual bool ConnectToServerApp()
         {
+            Disconnect();
             ocx = (NetICmd)CreateServerObject(ProgId);
             if (ocx == null)
                 return false;

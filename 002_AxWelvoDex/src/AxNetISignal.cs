@@ -29,6 +29,7 @@ namespace AxWelvoDex
 
         public virtual bool ConnectToServerApp()
         {
+            Disconnect();
             ocx = (NetISignal)CreateServerObject(ProgId);
             if (ocx == null)
                 return false;

@@ -28,6 +28,7 @@ namespace AxWelvoDex
 
         public virtual bool ConnectToServerApp()
         {
+            Disconnect();
             ocx = (NetIStatus)CreateServerObject(ProgId);
             if (ocx == null)
                 return false;

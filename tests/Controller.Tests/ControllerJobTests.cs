@@ -42,6 +42,7 @@ namespace Controller.Tests
 			frmMain form = Host.NewForm();
 			form.InitPrjParamsWithArgs(Host.Args("wrong"));
 			form.Show();
+			Assert.True(form.ClientRectangle.Contains(((Button)Host.Get(form, "bynCancel")).Bounds));
 			Assert.True(Host.WaitFor(() => Host.Printed("web message 400 WebCom failed to connect")), Host.Output);
 			Assert.True(Host.WaitFor(() => !form.Visible));
 			Assert.False(form.IsWebServiceLogin);

@@ -1,6 +1,8 @@
 using System;
 using System.IO;
+using System.Reflection;
 using System.Text.RegularExpressions;
+using System.Threading;
 using System.Windows.Forms;
 using AppConfiguration;
 using RemotingServer;
@@ -86,9 +88,30 @@ namespace Controller.Tests
 			Host.Call(form, "OnWrapNotify", form.ControllerCtrlWrap, new RemotingControllerCtrlWrapNotifyEventArgs(type));
 			Assert.Equal(nProgress, ((ProgressBar)Host.Get(form, "progressBar1")).Value);
 			Assert.Equal(message == null, form.Visible);
+			Assert.Equal(message == null, ((NotifyIcon)Host.Get(form, "notifyIcon1")).Visible);
 			if (message != null)
 				Assert.True(Host.Printed(message), Host.Output);
 			form.Dispose();
+		}
+
+		[Fact]
+		public void C9_ANoticeFromAnotherThreadAfterTheFormsThreadEndedDoesNotBlock()
+		{
+			RemotingControllerCtrlWrap wrap = new RemotingControllerCtrlWrap();
+			wrap.OnNotify += delegate { };
+			Thread formThread = new Thread(delegate()
+			{
+				SynchronizationContext.SetSynchronizationContext(new Host.ThreadContext());
+				wrap.AsyncLoginWebServiceBegin("http://127.0.0.1:1/WebControlService.asmx", "Simulation", 1, 7000, "secret", "RTPRO", "a", "b", 0);
+			});
+			formThread.Start();
+			formThread.Join();
+			typeof(RemotingControllerCtrlWrap).GetField("controllerObject", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(wrap,
+				Activator.GetObject(typeof(RemotingServer.Interface.IControllerObject), "http://127.0.0.1:1/WebControlService.rem"));
+
+			Thread ping = new Thread(wrap.Ping);
+			ping.Start();
+			Assert.True(ping.Join(5000));
 		}
 
 		[Fact]

@@ -119,7 +119,7 @@ namespace Controller.Tests
 		/// Runs posted work on the thread that made it, as the program's one UI thread does
 		/// (Mono's own context runs it on the first thread that made one).
 		/// </summary>
-		private class ThreadContext : SynchronizationContext
+		internal class ThreadContext : SynchronizationContext
 		{
 			private Control control = new Control();
 

@@ -88,6 +88,21 @@ namespace Libraries.Tests
 		}
 
 		[Fact]
+		public void ConnectingAgainLetsGoOfTheObjectItHad()
+		{
+			NetISignalDouble first = Connect<NetISignalDouble>(signal, signal.ConnectToServerApp);
+			NetISignalDouble second = Connect<NetISignalDouble>(signal, signal.ConnectToServerApp);
+			int nRaised = 0;
+			signal.OnUpdateSignal += delegate { nRaised++; };
+
+			first.Raise(1, 2, 3, 4);
+			second.Raise(1, 2, 3, 4);
+
+			Assert.Equal(1, nRaised);
+			Assert.Equal(1, first.nDisconnects);
+		}
+
+		[Fact]
 		public void GetIntStatusArrayHandsBackTheOutValue()
 		{
 			object pRet = null;

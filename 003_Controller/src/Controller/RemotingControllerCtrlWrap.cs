@@ -67,6 +67,7 @@ namespace Controller
 		private string remotingManagerUrl;
 		private PostMessageHandle remotingMessageHandle;
 		private SynchronizationContext uiContext;
+		private Thread uiThread;
 		private WebControlService.WebControlService webService;
 		private IControllerObject controllerObject;
 		private IControllerProject controllerProject;
@@ -86,6 +87,7 @@ namespace Controller
 			string strSoftwareType, string strSoftwareCode, string strHardwareCode, int nProjectType)
 		{
 			uiContext = SynchronizationContext.Current;
+			uiThread = Thread.CurrentThread;
 			Thread thread = new Thread(delegate()
 			{
 				LoginWebService(strWebURL, strHardwareType, nHardwareSN, nPortNumber, strPassword,
@@ -264,10 +266,10 @@ namespace Controller
 			if (handler == null)
 				return;
 			RemotingControllerCtrlWrapNotifyEventArgs e = new RemotingControllerCtrlWrapNotifyEventArgs(notifyType);
-			if (uiContext == null)
+			if (uiContext == null || Thread.CurrentThread == uiThread)
 				handler(this, e);
 			else
-				uiContext.Send(delegate { handler(this, e); }, null);
+				uiContext.Post(delegate { handler(this, e); }, null);
 		}
 	}
 }

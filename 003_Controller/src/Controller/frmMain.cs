@@ -969,6 +969,7 @@ namespace Controller
                         axNetICmd.SendWebMsg(
                             400, 
                             "WebCom failed to connect to the remote web server.");
+                        notifyIcon1.Visible = false;
                         Application.Exit();
                         break;
                     }
@@ -977,6 +978,7 @@ namespace Controller
                         axNetICmd.SendWebMsg(
                             300,
                             "WebCom disconnected.");
+                        notifyIcon1.Visible = false;
                         Application.Exit();
                         break;
                     }
@@ -985,6 +987,7 @@ namespace Controller
                         axNetICmd.SendWebMsg(
                             400,
                             "Network error. WebCom disconnected.");
+                        notifyIcon1.Visible = false;
                         Application.Exit();
                         break;
                     }
@@ -1051,6 +1054,7 @@ namespace Controller
         #region EVENT_HANDLERS
 		private void OnLoad(object sender, System.EventArgs e)
 		{
+            ClientSize = new System.Drawing.Size(384, 73);
             timerWebLogin.Interval = 2000;
             timerWebLogin.Enabled = true;
             timerWebLogin.Start();
