@@ -120,8 +120,7 @@ namespace Controller.Tests
 			frmMain form = Host.LoggedIn();
 			// The server's objects live in this process; the wrap is handed one that can't be
 			// reached instead.
-			typeof(RemotingControllerCtrlWrap).GetField("controllerObject", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(form.ControllerCtrlWrap,
-				Activator.GetObject(typeof(RemotingServer.Interface.IControllerObject), "http://127.0.0.1:1/WebControlService.rem"));
+			Host.LoseServer(form.ControllerCtrlWrap);
 			form.ControllerCtrlWrap.Ping();
 			Assert.True(Host.WaitFor(() => Host.Printed("web message 400 Network error. WebCom disconnected.")), Host.Output);
 			Assert.False(form.IsWebServiceLogin);

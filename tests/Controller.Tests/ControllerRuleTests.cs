@@ -1,6 +1,5 @@
 using System;
 using System.IO;
-using System.Reflection;
 using System.Text.RegularExpressions;
 using System.Threading;
 using System.Windows.Forms;
@@ -106,8 +105,7 @@ namespace Controller.Tests
 			});
 			formThread.Start();
 			formThread.Join();
-			typeof(RemotingControllerCtrlWrap).GetField("controllerObject", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(wrap,
-				Activator.GetObject(typeof(RemotingServer.Interface.IControllerObject), "http://127.0.0.1:1/WebControlService.rem"));
+			Host.LoseServer(wrap);
 
 			Thread ping = new Thread(wrap.Ping);
 			ping.Start();

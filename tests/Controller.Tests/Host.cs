@@ -108,6 +108,15 @@ namespace Controller.Tests
 			return obj.GetType().GetMethod(name, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(obj, args);
 		}
 
+		/// <summary>
+		/// Hands the wrap a server object that can't be reached, as a lost connection leaves it.
+		/// </summary>
+		internal static void LoseServer(RemotingControllerCtrlWrap wrap)
+		{
+			typeof(RemotingControllerCtrlWrap).GetField("controllerObject", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(wrap,
+				Activator.GetObject(typeof(RemotingServer.Interface.IControllerObject), "http://127.0.0.1:1/WebControlService.rem"));
+		}
+
 		internal static WebControlServer.ControllerObject Session(frmMain form)
 		{
 			object wrap = form.ControllerCtrlWrap;

@@ -969,8 +969,7 @@ namespace Controller
                         axNetICmd.SendWebMsg(
                             400, 
                             "WebCom failed to connect to the remote web server.");
-                        notifyIcon1.Visible = false;
-                        Application.Exit();
+                        DoExit();
                         break;
                     }
                 case RemotingNotifyType.LOGOUT:
@@ -978,8 +977,7 @@ namespace Controller
                         axNetICmd.SendWebMsg(
                             300,
                             "WebCom disconnected.");
-                        notifyIcon1.Visible = false;
-                        Application.Exit();
+                        DoExit();
                         break;
                     }
                 case RemotingNotifyType.EXCEPTION:
@@ -987,8 +985,7 @@ namespace Controller
                         axNetICmd.SendWebMsg(
                             400,
                             "Network error. WebCom disconnected.");
-                        notifyIcon1.Visible = false;
-                        Application.Exit();
+                        DoExit();
                         break;
                     }
             }
@@ -1054,6 +1051,7 @@ namespace Controller
         #region EVENT_HANDLERS
 		private void OnLoad(object sender, System.EventArgs e)
 		{
+            // Mono takes the menu's height out of the designer's client size; it is set again here.
             ClientSize = new System.Drawing.Size(384, 73);
             timerWebLogin.Interval = 2000;
             timerWebLogin.Enabled = true;
