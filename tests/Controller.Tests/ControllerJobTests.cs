@@ -42,7 +42,9 @@ namespace Controller.Tests
 			frmMain form = Host.NewForm();
 			form.InitPrjParamsWithArgs(Host.Args("wrong"));
 			form.Show();
-			Assert.True(form.ClientRectangle.Contains(((Button)Host.Get(form, "bynCancel")).Bounds));
+			Button cancel = (Button)Host.Get(form, "bynCancel");
+			Assert.True(form.ClientRectangle.Contains(cancel.Bounds));
+			Assert.Equal(22, cancel.Height);
 			Assert.True(Host.WaitFor(() => Host.Printed("web message 400 WebCom failed to connect")), Host.Output);
 			Assert.True(Host.WaitFor(() => !form.Visible));
 			Assert.False(form.IsWebServiceLogin);

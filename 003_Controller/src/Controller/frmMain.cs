@@ -1051,8 +1051,10 @@ namespace Controller
         #region EVENT_HANDLERS
 		private void OnLoad(object sender, System.EventArgs e)
 		{
-            // Mono takes the menu's height out of the designer's client size; it is set again here.
+            // Mono takes the menu's height out of the designer's client size, and its font scales Cancel
+            // below the height at which Mono draws a caption; both are set again here.
             ClientSize = new System.Drawing.Size(384, 73);
+            bynCancel.Height = 22;
             timerWebLogin.Interval = 2000;
             timerWebLogin.Enabled = true;
             timerWebLogin.Start();
