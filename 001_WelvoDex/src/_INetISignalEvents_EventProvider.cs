@@ -61,6 +61,7 @@ namespace WelvoDex
 			Monitor.Enter(this);
 			try
 			{
+				if (m_aEventSinkHelpers == null) return;
 				int				count = m_aEventSinkHelpers.Count;
 				for (int i = 0; i < count; i++)
 				{
@@ -113,14 +114,15 @@ namespace WelvoDex
 		}
 
 		/// <summary>
-		/// After the final removal the list is null, so another remove before the next add fails on
-		/// the Count read.
+		/// After the final removal the list is null, so another remove before the next add changes
+		/// nothing.
 		/// </summary>
 		public void remove_OnAllocSignalReady(_INetISignalEvents_OnAllocSignalReadyEventHandler OldDelegate)
 		{
 			Monitor.Enter(this);
 			try
 			{
+				if (m_aEventSinkHelpers == null) return;
 				int				count = m_aEventSinkHelpers.Count;
 				for (int i = 0; i < count; i++)
 				{
@@ -176,6 +178,7 @@ namespace WelvoDex
 			Monitor.Enter(this);
 			try
 			{
+				if (m_aEventSinkHelpers == null) return;
 				int				count = m_aEventSinkHelpers.Count;
 				for (int i = 0; i < count; i++)
 				{

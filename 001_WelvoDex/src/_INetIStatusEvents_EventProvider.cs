@@ -59,13 +59,14 @@ namespace WelvoDex
 
 		/// <summary>
 		/// Removes only the first sink whose delegate equals the given one; a delegate that was
-		/// never added changes nothing.
+		/// never added, or any with no sink left, changes nothing.
 		/// </summary>
 		public void remove_OnUpdateStatus(_INetIStatusEvents_OnUpdateStatusEventHandler OldDelegate)
 		{
 			Monitor.Enter(this);
 			try
 			{
+				if (m_aEventSinkHelpers == null) return;
 				// Count is read before removal, so a value of 1 means this sink was the last one.
 				int				count = m_aEventSinkHelpers.Count;
 				for (int i = 0; i < count; i++)

@@ -216,6 +216,7 @@ Friend Class frmMain
     Public Sub DispSignal(ByVal nSize As Integer, ByVal fMax As Single, ByVal fMin As Single)
 
         Dim pen1 As New Pen(Color.Green, 1)
+        Dim g As Graphics ' One drawing surface for the whole trace, released with the pen
         Dim f, fy As Single ' Range and vertical scale
         Dim fh, fH2, fY2, fx2 As Single ' Height and width of graph
         Dim fNew, fOld As Single ' New and Old y data
@@ -238,14 +239,15 @@ Friend Class frmMain
             fy = fh / f
 
             ' Erase the previous graph by clearing it with the back color
-            .CreateGraphics.Clear(.BackColor)
+            g = .CreateGraphics
+            g.Clear(.BackColor)
 
             ' The first segment starts at x = 0 with element 1's height.
             fOld = 0
             'first value
             fY2 = fh - ((vData(1) - fMin) * fy)
             ' Calculate new value points
-            For i = 2 To nSize - 1
+            For i = 2 To nSize
                 ' Divide the width of the box into nSize segments 
                 ' Give each point a location on the X axis
                 fx2 = (i * fH2) / nSize
@@ -258,13 +260,15 @@ Friend Class frmMain
 
 
                 ' Draw a line between the new and old point
-                .CreateGraphics.DrawLine(pen1, fOld, fY2, fx2, fNew)
+                g.DrawLine(pen1, fOld, fY2, fx2, fNew)
 
                 ' Assign the new point as the old point for the next draw
                 fOld = fx2
                 fY2 = fNew
             Next i
+            g.Dispose()
         End With
+        pen1.Dispose()
     End Sub
 	
 	Private Sub UpdateParameter()

@@ -305,6 +305,11 @@ Friend Class frmParams
 	End Sub
 	
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
+		' A number that is no number applies nothing and keeps the dialog open.
+		If Not IsNumeric(txtNumber.Text) Then
+			MsgBox("Number: enter a number.")
+			Exit Sub
+		End If
 		SetParameters()
 		Me.Close()
 	End Sub

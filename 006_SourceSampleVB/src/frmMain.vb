@@ -77,10 +77,13 @@ Partial Friend Class frmMain
 	End Sub
 	Private Sub SetParams()
 		'Set source parameters into Dordarel control software
+		' Empty or non-numeric text sends nothing.
+		If Not (IsNumeric(Amplitude.Text) And IsNumeric(SinFreq.Text) And IsNumeric(BurstDutyCycle.Text) And IsNumeric(ControlCoupling.Text)) Then
+			MsgBox("Amplitude, Sin Freq, BurstDutyCycle and ControlCoupling must be numbers.")
+			Exit Sub
+		End If
 		With ME4R.Source
 			.Type(1) = cmbTypes.Text
-			' CDbl and CInt throw on empty or non-numeric text. Any values assigned before the
-			' failing one have already been sent.
 			.Amplitude(1) = CDbl(Amplitude.Text)
 			.SineFreq(1) = CDbl(SinFreq.Text)
 			.BurstDutyCycle(1) = CDbl(BurstDutyCycle.Text)
@@ -241,6 +244,7 @@ Partial Friend Class frmMain
 		Dim fScale As Single
 		Dim i As Integer
 		Dim x1, y1, x2, y2 As Single
+		Dim g As Graphics ' One drawing surface for the whole trace, released with the pen
 		
 		'initialize a pen object
 		Pen1 = New Pen(System.Drawing.Color.Green, 1)
@@ -260,8 +264,11 @@ Partial Friend Class frmMain
 			
 			' Drawings made through CreateGraphics are not kept, so a repaint of the box erases
 			' the trace until the next data event.
-			.CreateGraphics.Clear(.BackColor)
-			Me.CreateGraphics.DrawLine(Pen1, x1, y1, x2, y2)
+			g = .CreateGraphics
+			g.Clear(.BackColor)
+			Using gForm As Graphics = Me.CreateGraphics
+				gForm.DrawLine(Pen1, x1, y1, x2, y2)
+			End Using
 			
 			x1 = 0
 			' fMin maps to the bottom edge and fMax to the top. With height 233 and a range of ±1,
@@ -273,11 +280,13 @@ Partial Friend Class frmMain
 				x2 = i * fWidth / nSize
 				y2 = fHeight - (vData(i) - fMin) * fScale
 				'draw the line on the Picture Box
-				.CreateGraphics.DrawLine(Pen1, x1, y1, x2, y2)
+				g.DrawLine(Pen1, x1, y1, x2, y2)
 				x1 = x2
 				y1 = y2
 			Next 
+			g.Dispose()
 		End With
+		Pen1.Dispose()
 	End Sub
 	
 	Private Sub ME4R_Error(ByVal nErrorID As Integer, ByVal sErrorStr As String) Handles ME4R.Error

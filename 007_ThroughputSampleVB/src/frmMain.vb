@@ -247,6 +247,7 @@ Friend Class frmMain
         Dim xs1, ys1 As Single
         Dim xs2, ys2 As Single
         Dim p As New Pen(System.Drawing.Color.Green, 1)
+        Dim g As Graphics ' One drawing surface for the whole trace, released with the pen
 
         yScale = fMax - fMin
         ' Only a span with magnitude under 0.0001 is clamped. This keeps fHeight / yScale finite.
@@ -263,7 +264,8 @@ Friend Class frmMain
 
             ' Drawing through CreateGraphics is not kept, so the next repaint of picGraph clears
             ' the trace.
-            .CreateGraphics().Clear(.BackColor)
+            g = .CreateGraphics()
+            g.Clear(.BackColor)
 
             xs1 = 0
             ys1 = fHeight - (vData(1) - fMin) * fYScaleFactor
@@ -273,12 +275,14 @@ Friend Class frmMain
                 ' lands at x = 176.5.
                 xs2 = (i * fWidth) / nSize
                 ys2 = fHeight - (vData(i) - fMin) * fYScaleFactor
-                .CreateGraphics().DrawLine(p, xs1, ys1, xs2, ys2)
+                g.DrawLine(p, xs1, ys1, xs2, ys2)
 
                 xs1 = xs2
                 ys1 = ys2
             Next i
+            g.Dispose()
         End With
+        p.Dispose()
 
 	End Sub
 	

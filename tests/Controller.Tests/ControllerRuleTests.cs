@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Reflection;
 using System.Text.RegularExpressions;
 using System.Threading;
 using System.Windows.Forms;
@@ -158,12 +159,13 @@ namespace Controller.Tests
 			Assert.Equal("a,b&amp;comma;c,d", settings.GetValue("List"));
 			Assert.Equal("a,b,c,d", settings.GetValue("List", typeof(string)));
 			Assert.Equal(42, settings.GetValue("N", typeof(int)));
-			Assert.Equal(new object[] { "a", "b&amp;comma;c", "d" }, settings.GetValues("List", typeof(string)));
+			Assert.Equal(new object[] { "a", "b,c", "d" }, settings.GetValues("List", typeof(string)));
 			Assert.Null(settings.GetValue("Missing"));
 			Assert.Null(settings.GetValues("Missing", typeof(string)));
 			Assert.True(settings.KeyExists("N"));
 			Assert.True(settings.ValueExists("List", " d "));
 			Assert.False(settings.ValueExists("List", "b"));
+			Assert.True(settings.ValueExists("List", "b,c"));
 			Assert.Equal("x", settings.GetSingleElement("//configuration/other/item").GetAttribute("name"));
 			Assert.Null(settings.GetSingleElement("//configuration/none"));
 		}
@@ -172,7 +174,7 @@ namespace Controller.Tests
 		public void AddsNewKeysAndValuesOnce()
 		{
 			settings.AddValue("New", "p,q");
-			settings.AddValues("List", new object[] { "d", "e" });
+			settings.AddValues("List", new object[] { "d", "e", "b,c" });
 			Assert.Equal("p,q", settings.GetValue("New", typeof(string)));
 			Assert.Equal("a,b&amp;comma;c,d,e", settings.GetValue("List"));
 			Assert.True(settings.HasPendingChanges);
@@ -185,8 +187,11 @@ namespace Controller.Tests
 			Assert.Equal("7", settings.GetValue("N"));
 			settings.Replace("N", new object[] { 1, 2, 1 });
 			Assert.Equal("1,2", settings.GetValue("N"));
+			settings.Replace("N", new object[] { "1,5", 2 });
+			Assert.Equal(new object[] { "1,5", "2" }, settings.GetValues("N", typeof(string)));
 			settings.Replace("List", "d", "z");
-			Assert.Equal("a,b&amp;comma;c,z", settings.GetValue("List"));
+			settings.Replace("List", "b,c", "y");
+			Assert.Equal("a,y,z", settings.GetValue("List"));
 			Assert.Throws<ApplicationException>(() => settings.Replace("List", "nope", "z"));
 			Assert.Throws<ApplicationException>(() => settings.Replace("Missing", "z"));
 		}
@@ -194,17 +199,19 @@ namespace Controller.Tests
 		[Fact]
 		public void RemovesKeysAndSingleValues()
 		{
-			settings.RemoveValue("List", "b&amp;comma;c");
+			settings.RemoveValue("List", "b,c");
 			Assert.Equal("a,d", settings.GetValue("List"));
 			settings.RemoveValue("List", "a");
 			settings.RemoveValue("List", "d");
 			Assert.Equal("", settings.GetValue("List"));
+			settings.AddValue("List", "e");
+			Assert.Equal("e", settings.GetValue("List"));
 			settings.Remove("N");
 			Assert.False(settings.KeyExists("N"));
 		}
 
 		[Fact]
-		public void SavesOnlyWhenDirtyAndAbandonsChanges()
+		public void SavesOnlyWhenDirtyAbandonsChangesAndAFailedFinalSaveEndsNothing()
 		{
 			DateTime written = new DateTime(2000, 1, 1, 0, 0, 0, DateTimeKind.Utc);
 			File.SetLastWriteTimeUtc(file, written);
@@ -220,6 +227,13 @@ namespace Controller.Tests
 			settings.Save();
 			Assert.False(settings.HasPendingChanges);
 			Assert.Equal("9", new AppSettingsManager(file).GetValue("N"));
+
+			settings.Replace("N", "10");
+			File.Delete(file);
+			Directory.CreateDirectory(file);
+			typeof(AppSettingsManager).GetMethod("Finalize", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(settings, null);
+			GC.SuppressFinalize(settings);
+			Directory.Delete(file);
 		}
 	}
 }

@@ -81,9 +81,12 @@ namespace Libraries.Tests
 		}
 
 		[Fact]
-		public void RemovingTheLastHandlerOfAnyEventReleasesTheConnectionPoint()
+		public void RemovingTheLastHandlerOfAnyEventReleasesTheConnectionPointAndARemoveWithNoSinkDoesNothing()
 		{
 			_INetISignalEvents_EventProvider signal = new _INetISignalEvents_EventProvider(cp);
+			_INetIStatusEvents_EventProvider status = new _INetIStatusEvents_EventProvider(cp);
+			signal.remove_OnProjectMsg(onMsg);
+			status.remove_OnUpdateStatus(onStatus);
 			signal.add_OnUpdateSignal(onUpdate);
 			signal.add_OnAllocSignalReady(onAlloc);
 			signal.remove_OnUpdateSignal(onUpdate);
@@ -92,6 +95,8 @@ namespace Libraries.Tests
 
 			signal.remove_OnAllocSignalReady(onAlloc);
 			signal.remove_OnUpdateSignal(onUpdate);
+			signal.remove_OnUpdateSignal(onUpdate);
+			signal.remove_OnAllocSignalReady(onAlloc);
 			signal.add_OnAllocSignalReady(onAlloc);
 
 			Assert.Equal(new[] { typeof(_INetISignalEvents).GUID, typeof(_INetISignalEvents).GUID }, cp.Finds);

@@ -98,8 +98,8 @@ Public Class MeasurementSampleTests
     End Sub
 
     <Fact>
-    Public Sub M5_OkWritesSetupAndAverage_CancelLeavesThem()
-        Dim sBefore = ""
+    Public Sub M5_OkWritesSetupAndAverage_CancelOrANumberThatIsNoneLeavesThem()
+        Dim sBefore = "", sMessage = "", bOpen = False
         Dim change = Sub(p As frmParams)
                          PickNext(p.CmbBlockSize)
                          PickNext(p.cmbSpan)
@@ -111,9 +111,14 @@ Public Class MeasurementSampleTests
         sBefore = setup()
         WithParams(Sub(p)
                        change(p)
+                       p.txtNumber.Text = "x"
+                       sMessage = MessageOf(AddressOf p.cmdOK.PerformClick)
+                       bOpen = p.Visible
                        p.CmdCancel.PerformClick()
                    End Sub)
         Assert.Equal(sBefore, setup())
+        Assert.Equal("Number: enter a number.", sMessage)
+        Assert.True(bOpen)
         Dim sChosen = ""
         WithParams(Sub(p)
                        change(p)

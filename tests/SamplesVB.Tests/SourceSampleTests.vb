@@ -29,7 +29,7 @@ Public Class SourceSampleTests
     End Sub
 
     <Fact>
-    Public Sub S2_SetThenGetParameters()
+    Public Sub S2_SetThenGetParameters_TextThatIsNoNumberSendsNothing()
         f.cmbTypes.SelectedIndex = 2
         f.Amplitude.Text = "2.5"
         f.SinFreq.Text = "60"
@@ -37,8 +37,10 @@ Public Class SourceSampleTests
         f.ControlCoupling.Text = "1"
         f.btnSet.PerformClick()
         Assert.Equal({f.cmbTypes.Text, "2.5", "60", "30", "1"}, {e.Source.Type(1), CStr(e.Source.Amplitude(1)), CStr(e.Source.SineFreq(1)), CStr(e.Source.BurstDutyCycle(1)), CStr(e.Source.ControlCoupling(1))})
-        f.Amplitude.Text = ""
+        f.Amplitude.Text = "3"
         f.SinFreq.Text = ""
+        Assert.NotNull(MessageOf(AddressOf f.btnSet.PerformClick))
+        Assert.Equal("2.5", CStr(e.Source.Amplitude(1)))
         f.btnGet.PerformClick()
         Assert.Equal("2.5", f.Amplitude.Text)
         Assert.Equal("60", f.SinFreq.Text)

@@ -283,8 +283,8 @@ namespace AppConfiguration
 					// Value already there so just exit.
 					return;
 				else {
-					// Value not there so add it.
-					settingElement.SetAttribute("value", String.Format("{0},{1}", this.GetValue(aKey), this._encodeCommas(aValue.Trim())));
+					// Value not there so add it; an empty list takes it as its only item.
+					settingElement.SetAttribute("value", String.Format(this.GetValue(aKey).Length == 0 ? "{1}" : "{0},{1}", this.GetValue(aKey), this._encodeCommas(aValue.Trim())));
 					dirty = true;
 				}
 			}
@@ -363,7 +363,7 @@ namespace AppConfiguration
 				throw ex;
 			}
 
-			settingElement.SetAttribute("value", aValue.Trim());
+			settingElement.SetAttribute("value", this._encodeCommas(aValue.Trim()));
 			dirty = true;
 		}
 
@@ -619,8 +619,8 @@ namespace AppConfiguration
 			if (settingElement != null)
 			{
 				// Splitting on raw commas is correct only because stored items have their commas
-				// encoded; an empty value yields one empty item, not zero.
-				return settingElement.GetAttribute("value").Split( new char[] {','});
+				// encoded; each item is decoded again. An empty value yields one empty item, not zero.
+				return this._decodeCommas(settingElement.GetAttribute("value").Split( new char[] {','}));
 			}
 			else
 				return null;
@@ -665,10 +665,14 @@ namespace AppConfiguration
 		/// </summary>
 		~AppSettingsManager() 
 		{
-			// auto save when destuctor invoked since there isn't an explicit 'close' in Windows
+			// auto save when destuctor invoked since there isn't an explicit 'close' in Windows;
+			// a file that can't be written loses the changes instead of ending the process
 			try 
 			{
 				this.Save();
+			}
+			catch (Exception)
+			{
 			}
 			finally 
 			{

@@ -836,15 +836,15 @@ namespace Controller
         private void axNetISignal_OnUpdateSignal(object sender, AxWelvoDex._INetISignalEvents_OnUpdateSignalEvent e)
         {
             // The controller can raise OnUpdateSignal again while a read is in progress. The lock
-            // plus the busy flag drop an overlapping event instead of queuing it. The flag is
-            // cleared only on the normal path, so an exception between setting and clearing it
-            // leaves it true and blocks later updates.
+            // plus the busy flag drop an overlapping event instead of queuing it. The call that
+            // set the flag clears it, also after an exception, so later updates still run.
+            bool bSetBusy = false;
             Monitor.Enter(this);
             try
             {
                 if (bOnUpdateSignalBusy)
                     return;
-                bOnUpdateSignalBusy = true;
+                bOnUpdateSignalBusy = bSetBusy = true;
                 string[] datArgs = ControllerCtrlWrap.GetRequestedSignalName();
 
                 if (datArgs != null)
@@ -862,11 +862,12 @@ namespace Controller
                     }
                 }
                 Thread.Sleep(5);
-                bOnUpdateSignalBusy = false;
 
             }
             finally
             {
+                if (bSetBusy)
+                    bOnUpdateSignalBusy = false;
                 Monitor.Exit(this);
             }
         }
@@ -882,20 +883,22 @@ namespace Controller
         {
             // Same drop-if-busy pattern as the signal handler. A status event that arrives during
             // an upload is skipped, not deferred.
+            bool bSetBusy = false;
             Monitor.Enter(this);
             try
             {
                 if (bOnUpdateStatusBusy)
                     return;
-                bOnUpdateStatusBusy = true;
+                bOnUpdateStatusBusy = bSetBusy = true;
 
                 UpdataWebServiceStatus();
 
                 Thread.Sleep(5);
-                bOnUpdateStatusBusy = false;
             }
             finally
             {
+                if (bSetBusy)
+                    bOnUpdateStatusBusy = false;
                 Monitor.Exit(this);
             }
         }
