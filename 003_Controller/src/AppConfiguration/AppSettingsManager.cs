@@ -284,7 +284,8 @@ namespace AppConfiguration
 					return;
 				else {
 					// Value not there so add it; an empty list takes it as its only item.
-					settingElement.SetAttribute("value", String.Format(this.GetValue(aKey).Length == 0 ? "{1}" : "{0},{1}", this.GetValue(aKey), this._encodeCommas(aValue.Trim())));
+					string oldValue = this.GetValue(aKey);
+					settingElement.SetAttribute("value", String.Format(oldValue.Length == 0 ? "{1}" : "{0},{1}", oldValue, this._encodeCommas(aValue.Trim())));
 					dirty = true;
 				}
 			}
