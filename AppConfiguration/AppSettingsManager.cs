@@ -143,9 +143,8 @@ namespace AppConfiguration
 				{
           if(aType == typeof(string))
           {
-            string val = (string)Convert.ChangeType(value, TypeCode.String);
             // Only string requests are decoded; other target types convert the raw stored text.
-            return _decodeCommas(val);
+            return _decodeCommas(value);
           }
           else
           {
@@ -274,7 +273,7 @@ namespace AppConfiguration
 
 			if (KeyExists(aKey)) 
 			{
-				XmlElement settingElement = (this._GetSettingsElement(aKey) as XmlElement);
+				XmlElement settingElement = this._GetSettingsElement(aKey);
 				// Get the values from the key.
 				string[] oldValues = this._GetValues(aKey);
 				// Is the value to be added already in the list of values?
@@ -589,9 +588,7 @@ namespace AppConfiguration
 		private XmlElement _CreateSettingsElement(string aKey, string aValue) 
 		{
 			XmlElement settingElement = this._CreateSettingsElement(aKey);
-			string val = this._encodeCommas(aValue);
-
-			settingElement.SetAttribute("value", val);
+			settingElement.SetAttribute("value", this._encodeCommas(aValue));
 			return settingElement;
 		}
 

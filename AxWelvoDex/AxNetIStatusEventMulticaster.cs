@@ -17,10 +17,9 @@ namespace AxWelvoDex
 
         public virtual void OnUpdateStatus(int nRunStatus)
         {
-            _INetIStatusEvents_OnUpdateStatusEvent e = new _INetIStatusEvents_OnUpdateStatusEvent(nRunStatus);
             // The parent is passed as sender, so handlers see the wrapper rather than this
             // multicaster.
-            parent.RaiseOnOnUpdateStatus(parent, e);
+            parent.RaiseOnOnUpdateStatus(parent, new _INetIStatusEvents_OnUpdateStatusEvent(nRunStatus));
         }
     }
 

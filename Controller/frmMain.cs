@@ -30,18 +30,15 @@ namespace Controller
 		}
 	
 		/// <summary>
-		/// The reply string is returned to the remoting caller. mainForm must be set before the
-		/// first callback, and Initialize does that.
+		/// The reply string is returned to the remoting caller.
 		/// </summary>
 		public string SubmissionCallback(RemotingServer.ControllerEventArgs e)
 		{
-			string reply = "Hello client";
 			Console.WriteLine("Callback in MyCallback class, on object: " + Message);
-			System.Windows.Forms.ContextMenu ctxMenu = mainForm.ContextMenu;
 
 			Console.WriteLine(e.MainID);
 	
-			return(reply);
+			return "Hello client";
 
 		}
 
@@ -124,7 +121,7 @@ namespace Controller
 
 		private System.Windows.Forms.Label label1;
 		private System.Windows.Forms.ProgressBar progressBar1;
-		private System.Windows.Forms.Button bynCancel;
+		private System.Windows.Forms.Button btnCancel;
 		private System.Windows.Forms.Timer timerWebLogin;
 
         MyCallbackClass myCallback = new MyCallbackClass("Test ");
@@ -637,7 +634,7 @@ namespace Controller
 			this.App_Exit = new System.Windows.Forms.MenuItem();
 			this.label1 = new System.Windows.Forms.Label();
 			this.progressBar1 = new System.Windows.Forms.ProgressBar();
-			this.bynCancel = new System.Windows.Forms.Button();
+			this.btnCancel = new System.Windows.Forms.Button();
 			this.timerWebLogin = new System.Windows.Forms.Timer(this.components);
 			((System.ComponentModel.ISupportInitialize)(this.axNetICmd)).BeginInit();
 			((System.ComponentModel.ISupportInitialize)(this.axNetISignal)).BeginInit();
@@ -698,7 +695,7 @@ namespace Controller
 																					  this.miConnect,
 																					  this.miDisconnect});
 			this.menuItem3.Text = "Controller Connect";
-			this.menuItem3.Popup += new System.EventHandler(this.OnPoputControllerConnect);
+			this.menuItem3.Popup += new System.EventHandler(this.OnPopupControllerConnect);
 			// 
 			// miConnect
 			// 
@@ -770,19 +767,19 @@ namespace Controller
 			this.progressBar1.Step = 1;
 			this.progressBar1.TabIndex = 4;
 			// 
-			// bynCancel
+			// btnCancel
 			// 
-			this.bynCancel.Location = new System.Drawing.Point(156, 51);
-			this.bynCancel.Name = "bynCancel";
-			this.bynCancel.Size = new System.Drawing.Size(76, 22);
-			this.bynCancel.TabIndex = 5;
-			this.bynCancel.Text = "Cancel";
-			this.bynCancel.Click += new System.EventHandler(this.bynCancel_Click);
+			this.btnCancel.Location = new System.Drawing.Point(156, 51);
+			this.btnCancel.Name = "btnCancel";
+			this.btnCancel.Size = new System.Drawing.Size(76, 22);
+			this.btnCancel.TabIndex = 5;
+			this.btnCancel.Text = "Cancel";
+			this.btnCancel.Click += new System.EventHandler(this.btnCancel_Click);
 			// 
 			// timerWebLogin
 			// 
 			this.timerWebLogin.Interval = 2000;
-			this.timerWebLogin.Tick += new System.EventHandler(this.timeWebLogin_Tick);
+			this.timerWebLogin.Tick += new System.EventHandler(this.timerWebLogin_Tick);
 			// 
 			// frmMain
 			// 
@@ -790,7 +787,7 @@ namespace Controller
 			this.ClientSize = new System.Drawing.Size(384, 73);
 			this.ControlBox = false;
 			this.Menu = this.mainMenu1;
-			this.Controls.Add(this.bynCancel);
+			this.Controls.Add(this.btnCancel);
 			this.Controls.Add(this.progressBar1);
 			this.Controls.Add(this.label1);
 			this.Controls.Add(this.axNetIStatus);
@@ -874,8 +871,6 @@ namespace Controller
 
         private void axNetISignal_OnAllocSignalReady(object sender, AxWelvoDex._INetISignalEvents_OnAllocSignalReadyEvent e)
         {
-            int nSigNum = e.nSigNum;
-
             UpdataWebServiceAllSignalNames();
         }
 
@@ -919,18 +914,18 @@ namespace Controller
             Console.WriteLine("Remoting_OnWebServicePostMessage() [MainID=" + e.MainID + ", SubID=" + e.SubID + "]");
             switch (e.MainID)
             {
-                case 100:
+                case (int)RemotingServer.MESSAGEID.COMMAND:
                     {
                         Console.WriteLine("Remoting_OnWebServicePostMessage: Receive Message: COMMAND");
                         SendMsgToProject.PostMessage(this.Handle, 1124, e.SubID, 0);
                         break;
                     }
-                case 101:
+                case (int)RemotingServer.MESSAGEID.NOTIFY:
                     {
                         Console.WriteLine("Remoting_OnWebServicePostMessage: Receive Message: NOTIFY");
                         break;
                     }
-                case 102:
+                case (int)RemotingServer.MESSAGEID.PING:
                     {
                         Console.WriteLine("Remoting_OnWebServicePostMessage: Receive Message: PING");
                         break;
@@ -1057,7 +1052,7 @@ namespace Controller
             // Mono takes the menu's height out of the designer's client size, and its font scales Cancel
             // below the height at which Mono draws a caption; both are set again here.
             ClientSize = new System.Drawing.Size(384, 73);
-            bynCancel.Height = 22;
+            btnCancel.Height = 22;
             timerWebLogin.Interval = 2000;
             timerWebLogin.Enabled = true;
             timerWebLogin.Start();
@@ -1166,7 +1161,7 @@ namespace Controller
              
 			miLogout.Enabled = !miLogin.Enabled;
         }
-		private void OnPoputControllerConnect(object sender, System.EventArgs e)
+		private void OnPopupControllerConnect(object sender, System.EventArgs e)
 		{
 			miConnect.Enabled = !IsNetIntegratorConnected;
 			miDisconnect.Enabled = IsNetIntegratorConnected;
@@ -1213,7 +1208,7 @@ namespace Controller
             DoExit();
         }
 
-		private void bynCancel_Click(object sender, System.EventArgs e)
+		private void btnCancel_Click(object sender, System.EventArgs e)
 		{
 			DoExit();
 		}
@@ -1222,7 +1217,7 @@ namespace Controller
         /// This is a one-shot timer. It is disabled first so that the 2-second tick, started in
         /// OnLoad, connects only once after the form shows.
         /// </summary>
-        private void timeWebLogin_Tick(object sender, EventArgs e)
+        private void timerWebLogin_Tick(object sender, EventArgs e)
         {
             timerWebLogin.Enabled = false;
             progressBar1.Value = 0;

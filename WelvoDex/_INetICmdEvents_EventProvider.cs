@@ -20,9 +20,9 @@ namespace WelvoDex
 			Guid							tmpGuid = new Guid(new byte[] { 0x83, 0xd1, 0x3c, 0x55, 0x42, 0xd2, 0xd3, 0x11, 0x8f, 0x99, 0x52, 0x54, 0xab, 0x16, 0x32, 0x13 });
 
 			m_ConnectionPointContainer.FindConnectionPoint(ref tmpGuid, out tmp);
-			m_ConnectionPoint = (UCOMIConnectionPoint)tmp;
+			m_ConnectionPoint = tmp;
 
-			m_aEventSinkHelpers = new System.Collections.ArrayList();
+			m_aEventSinkHelpers = new ArrayList();
 		}
 
 		#region IDisposable Members

@@ -22,9 +22,9 @@ namespace WelvoDex
 
 			// Throws if the container has no connection point for this interface id.
 			m_ConnectionPointContainer.FindConnectionPoint(ref tmpGuid, out tmp);
-			m_ConnectionPoint = (UCOMIConnectionPoint)tmp;
+			m_ConnectionPoint = tmp;
 
-			m_aEventSinkHelpers = new System.Collections.ArrayList();
+			m_aEventSinkHelpers = new ArrayList();
 		}
 
 		#region _INetIStatusEvents_Event Members
