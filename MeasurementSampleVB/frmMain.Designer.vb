@@ -30,8 +30,8 @@ Partial Class frmMain
     Public WithEvents cmdStopSource As System.Windows.Forms.Button
     Public WithEvents cmdStartDAC As System.Windows.Forms.Button
     Public WithEvents picGraph As System.Windows.Forms.PictureBox
-    Public WithEvents Command3 As System.Windows.Forms.Button
-    Public WithEvents Command2 As System.Windows.Forms.Button
+    Public WithEvents cmdStopADC As System.Windows.Forms.Button
+    Public WithEvents cmdStartADC As System.Windows.Forms.Button
     Public WithEvents Label8 As System.Windows.Forms.Label
     Public WithEvents _Label9_1 As System.Windows.Forms.Label
     Public WithEvents _Label9_2 As System.Windows.Forms.Label
@@ -63,8 +63,8 @@ Partial Class frmMain
         Me.cmdStopSource = New System.Windows.Forms.Button
         Me.cmdStartDAC = New System.Windows.Forms.Button
         Me.picGraph = New System.Windows.Forms.PictureBox
-        Me.Command3 = New System.Windows.Forms.Button
-        Me.Command2 = New System.Windows.Forms.Button
+        Me.cmdStopADC = New System.Windows.Forms.Button
+        Me.cmdStartADC = New System.Windows.Forms.Button
         Me.Label8 = New System.Windows.Forms.Label
         Me._Label9_1 = New System.Windows.Forms.Label
         Me._Label9_2 = New System.Windows.Forms.Label
@@ -261,33 +261,33 @@ Partial Class frmMain
         Me.picGraph.TabIndex = 2
         Me.picGraph.TabStop = False
         '
-        'Command3
+        'cmdStopADC
         '
-        Me.Command3.BackColor = System.Drawing.SystemColors.Control
-        Me.Command3.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Command3.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Command3.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Command3.Location = New System.Drawing.Point(128, 144)
-        Me.Command3.Name = "Command3"
-        Me.Command3.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Command3.Size = New System.Drawing.Size(113, 25)
-        Me.Command3.TabIndex = 1
-        Me.Command3.Text = "Stop measurement"
-        Me.Command3.UseVisualStyleBackColor = False
+        Me.cmdStopADC.BackColor = System.Drawing.SystemColors.Control
+        Me.cmdStopADC.Cursor = System.Windows.Forms.Cursors.Default
+        Me.cmdStopADC.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdStopADC.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.cmdStopADC.Location = New System.Drawing.Point(128, 144)
+        Me.cmdStopADC.Name = "cmdStopADC"
+        Me.cmdStopADC.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.cmdStopADC.Size = New System.Drawing.Size(113, 25)
+        Me.cmdStopADC.TabIndex = 1
+        Me.cmdStopADC.Text = "Stop measurement"
+        Me.cmdStopADC.UseVisualStyleBackColor = False
         '
-        'Command2
+        'cmdStartADC
         '
-        Me.Command2.BackColor = System.Drawing.SystemColors.Control
-        Me.Command2.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Command2.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Command2.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Command2.Location = New System.Drawing.Point(8, 144)
-        Me.Command2.Name = "Command2"
-        Me.Command2.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Command2.Size = New System.Drawing.Size(113, 25)
-        Me.Command2.TabIndex = 0
-        Me.Command2.Text = "Start measurement"
-        Me.Command2.UseVisualStyleBackColor = False
+        Me.cmdStartADC.BackColor = System.Drawing.SystemColors.Control
+        Me.cmdStartADC.Cursor = System.Windows.Forms.Cursors.Default
+        Me.cmdStartADC.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdStartADC.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.cmdStartADC.Location = New System.Drawing.Point(8, 144)
+        Me.cmdStartADC.Name = "cmdStartADC"
+        Me.cmdStartADC.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.cmdStartADC.Size = New System.Drawing.Size(113, 25)
+        Me.cmdStartADC.TabIndex = 0
+        Me.cmdStartADC.Text = "Start measurement"
+        Me.cmdStartADC.UseVisualStyleBackColor = False
         '
         'Label8
         '
@@ -418,8 +418,8 @@ Partial Class frmMain
         Me.Controls.Add(Me.cmdStopSource)
         Me.Controls.Add(Me.cmdStartDAC)
         Me.Controls.Add(Me.picGraph)
-        Me.Controls.Add(Me.Command3)
-        Me.Controls.Add(Me.Command2)
+        Me.Controls.Add(Me.cmdStopADC)
+        Me.Controls.Add(Me.cmdStartADC)
         Me.Controls.Add(Me.Label8)
         Me.Controls.Add(Me._Label9_1)
         Me.Controls.Add(Me._Label9_2)

@@ -104,8 +104,8 @@ Friend Class frmMain
         End While
 
         ' Do a simple set up
-        Command2.Enabled = True
-        Command3.Enabled = True
+        cmdStartADC.Enabled = True
+        cmdStopADC.Enabled = True
         cmdStartDAC.Enabled = True
         cmdStopSource.Enabled = True
 
@@ -114,22 +114,22 @@ Friend Class frmMain
 
     End Sub
 	
-    Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click
+    Private Sub cmdStartADC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStartADC.Click
         ' The list is refreshed before starting so only currently enabled inputs can be chosen.
         ' Set Parameters stays disabled until Stop or MeasEnded.
         UpdateChannel()
         ME4R.Start()
 
-        Command2.Enabled = False
-        Command3.Enabled = True
+        cmdStartADC.Enabled = False
+        cmdStopADC.Enabled = True
         cmdSetParams.Enabled = False
     End Sub
 	
-    Private Sub Command3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command3.Click
+    Private Sub cmdStopADC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStopADC.Click
         ME4R.Stop()
 
-        Command2.Enabled = True
-        Command3.Enabled = False
+        cmdStartADC.Enabled = True
+        cmdStopADC.Enabled = False
         cmdSetParams.Enabled = True
 
     End Sub
@@ -145,8 +145,8 @@ Friend Class frmMain
         ' must happen before OpenHardware.
         ME4R = New MeasEngine()
 
-        Command2.Enabled = False
-        Command3.Enabled = False
+        cmdStartADC.Enabled = False
+        cmdStopADC.Enabled = False
         cmdStartDAC.Enabled = False
         cmdStopSource.Enabled = False
 
@@ -306,14 +306,12 @@ Friend Class frmMain
     End Sub
 	
 	Private Sub ME4R_Error(ByVal nErrorID As Integer, ByVal sErrorStr As String) Handles ME4R.Error
-        Dim TMsg As Object
-        TMsg = "Error Code: " & CStr(nErrorID) & ",    " & sErrorStr
-        MsgBox(TMsg)
+        MsgBox("Error Code: " & CStr(nErrorID) & ",    " & sErrorStr)
 	End Sub
 	
     Private Sub ME4R_MeasEnded() Handles ME4R.MeasEnded
-        Command2.Enabled = True
-        Command3.Enabled = False
+        cmdStartADC.Enabled = True
+        cmdStopADC.Enabled = False
         cmdSetParams.Enabled = True
     End Sub
 

@@ -12,7 +12,7 @@ Partial Class frmMain
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents Command1 As System.Windows.Forms.Button
+	Public WithEvents CmdHelp As System.Windows.Forms.Button
 	Public WithEvents cmdStartDAC As System.Windows.Forms.Button
 	Public WithEvents cmdStopDAC As System.Windows.Forms.Button
 	Public WithEvents cmdStartADC As System.Windows.Forms.Button
@@ -33,12 +33,12 @@ Partial Class frmMain
 	Public WithEvents fSetting As System.Windows.Forms.GroupBox
 	Public WithEvents picGraph As System.Windows.Forms.PictureBox
 	Public WithEvents Label8 As System.Windows.Forms.Label
-	Public WithEvents Label1 As System.Windows.Forms.Label
+	Public WithEvents lblState As System.Windows.Forms.Label
 	Public WithEvents Label9 As System.Windows.Forms.Label
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
-		Me.Command1 = New System.Windows.Forms.Button
+		Me.CmdHelp = New System.Windows.Forms.Button
 		Me.fCmd = New System.Windows.Forms.GroupBox
 		Me.cmdStartDAC = New System.Windows.Forms.Button
 		Me.cmdStopDAC = New System.Windows.Forms.Button
@@ -59,24 +59,24 @@ Partial Class frmMain
 		Me.Label7 = New System.Windows.Forms.Label
 		Me.picGraph = New System.Windows.Forms.PictureBox
 		Me.Label8 = New System.Windows.Forms.Label
-		Me.Label1 = New System.Windows.Forms.Label
+		Me.lblState = New System.Windows.Forms.Label
 		Me.Label9 = New System.Windows.Forms.Label
 		Me.fCmd.SuspendLayout()
 		Me.fSetting.SuspendLayout()
 		Me.SuspendLayout()
 		'
-		'Command1
+		'CmdHelp
 		'
-		Me.Command1.BackColor = System.Drawing.SystemColors.Control
-		Me.Command1.Cursor = System.Windows.Forms.Cursors.Default
-		Me.Command1.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-		Me.Command1.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.Command1.Location = New System.Drawing.Point(552, 280)
-		Me.Command1.Name = "Command1"
-		Me.Command1.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me.Command1.Size = New System.Drawing.Size(81, 33)
-		Me.Command1.TabIndex = 20
-		Me.Command1.Text = "Help"
+		Me.CmdHelp.BackColor = System.Drawing.SystemColors.Control
+		Me.CmdHelp.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CmdHelp.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.CmdHelp.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.CmdHelp.Location = New System.Drawing.Point(552, 280)
+		Me.CmdHelp.Name = "CmdHelp"
+		Me.CmdHelp.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CmdHelp.Size = New System.Drawing.Size(81, 33)
+		Me.CmdHelp.TabIndex = 20
+		Me.CmdHelp.Text = "Help"
 		'
 		'fCmd
 		'
@@ -366,19 +366,19 @@ Partial Class frmMain
 		Me.Label8.Text = "1.  Select desired Source Settings    2.  Click on Set Parameters           3." & _
 		"  Click Start Measurement           4.  Click Start Source"
 		'
-		'Label1
+		'lblState
 		'
-		Me.Label1.BackColor = System.Drawing.SystemColors.ActiveCaptionText
-		Me.Label1.Cursor = System.Windows.Forms.Cursors.Default
-		Me.Label1.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-		Me.Label1.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.Label1.Location = New System.Drawing.Point(384, 280)
-		Me.Label1.Name = "Label1"
-		Me.Label1.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me.Label1.Size = New System.Drawing.Size(97, 17)
-		Me.Label1.TabIndex = 1
-		Me.Label1.Text = "Source Status"
-		Me.Label1.TextAlign = System.Drawing.ContentAlignment.TopCenter
+		Me.lblState.BackColor = System.Drawing.SystemColors.ActiveCaptionText
+		Me.lblState.Cursor = System.Windows.Forms.Cursors.Default
+		Me.lblState.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblState.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.lblState.Location = New System.Drawing.Point(384, 280)
+		Me.lblState.Name = "lblState"
+		Me.lblState.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.lblState.Size = New System.Drawing.Size(97, 17)
+		Me.lblState.TabIndex = 1
+		Me.lblState.Text = "Source Status"
+		Me.lblState.TextAlign = System.Drawing.ContentAlignment.TopCenter
 		'
 		'Label9
 		'
@@ -398,12 +398,12 @@ Partial Class frmMain
 		Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
 		Me.BackColor = System.Drawing.SystemColors.Control
 		Me.ClientSize = New System.Drawing.Size(640, 334)
-		Me.Controls.Add(Me.Command1)
+		Me.Controls.Add(Me.CmdHelp)
 		Me.Controls.Add(Me.fCmd)
 		Me.Controls.Add(Me.fSetting)
 		Me.Controls.Add(Me.picGraph)
 		Me.Controls.Add(Me.Label8)
-		Me.Controls.Add(Me.Label1)
+		Me.Controls.Add(Me.lblState)
 		Me.Controls.Add(Me.Label9)
 		Me.Cursor = System.Windows.Forms.Cursors.Default
 		Me.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))

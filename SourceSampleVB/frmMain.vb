@@ -131,7 +131,7 @@ Partial Friend Class frmMain
 		ME4R.Source.Stop()
 	End Sub
 	
-	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
+	Private Sub CmdHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdHelp.Click
 		MsgBox("This application demonstrates how to control the Dordarel front end source. " & vbNewLine & _
 		       vbNewLine & _
 		       "Start and Stop Source send commands to turn on and off the source output.  " & vbNewLine & _
@@ -190,21 +190,18 @@ Partial Friend Class frmMain
 			'displays the time data within specified min and max with measured unit 
 			DispSignal(UBound(vData), fMax, fMin)
 		End If
-		Label1.Text = ME4R.Source.State(1)
+		lblState.Text = ME4R.Source.State(1)
 		ME4R.ReadDone()
 		
 	End Sub
 	
 	Public Sub OpenHardware()
-		Dim t As Object
 		ME4R.Address = ""
 		
 		' Create a link and initialize the front end hardware
 		ME4R.Open()
 		
 		Me.EnableButton(True)
-		
-		t = 100
 		
 		' You have to make sure the system is ready before getting  
 		' parameters from fornt end and continue
@@ -290,8 +287,6 @@ Partial Friend Class frmMain
 	End Sub
 	
 	Private Sub ME4R_Error(ByVal nErrorID As Integer, ByVal sErrorStr As String) Handles ME4R.Error
-		Dim s As Object
-		s = "Error Code: " & CStr(nErrorID) & ",    " & sErrorStr
-		MsgBox(s)
+		MsgBox("Error Code: " & CStr(nErrorID) & ",    " & sErrorStr)
 	End Sub
 End Class

@@ -111,9 +111,6 @@ Friend Class frmMain
 	
 	Public Sub OpenSystem()
 		
-        Dim i As Object
-        Dim sID As Short
-		
 		ME4R.Open()
 		EnableButton(True)
 		
@@ -289,20 +286,16 @@ Friend Class frmMain
 	Private Sub ME4R_Error(ByVal nErrorID As Integer, ByVal sErrorStr As String) Handles ME4R.Error
 		
 		
-		Dim IDstr2 As Object
-		IDstr2 = "Error Code: " & CStr(nErrorID) & ",    " & sErrorStr
-        MsgBox(IDstr2)
+        MsgBox("Error Code: " & CStr(nErrorID) & ",    " & sErrorStr)
 		
 	End Sub
 	
 	Private Sub ME4R_RecordDone(ByVal nFlag As Integer) Handles ME4R.RecordDone
 		
 		
-		Dim sDone As String
 		' Stops the measurement once the engine reports that the recording is complete.
 		ME4R.Stop()
-		sDone = "Recording has finished."
-		MsgBox(sDone)
+		MsgBox("Recording has finished.")
 		
 	End Sub
 End Class

@@ -246,7 +246,7 @@ Public Class MeasEngine
     End Sub
 End Class
 
-''' <summary>The engine's class, as 007 creates it.</summary>
+''' <summary>The engine's class, as the throughput sample creates it.</summary>
 Public Class MeasEngineClass
     Inherits MeasEngine
 End Class
