@@ -12,7 +12,7 @@ namespace Controller.Tests
 	public class ControllerJobTests
 	{
 		[Fact]
-		public void C1_StartConnectsLogsInUploadsAndHidesToTheTray()
+		public void StartConnectsLogsInUploadsAndHidesToTheTray()
 		{
 			frmMain form = Host.LoggedIn();
 			WebControlServer.ControllerObject session = Host.Session(form);
@@ -29,7 +29,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C1_FewerThanSevenArgumentsEndAtOnce()
+		public void FewerThanSevenArgumentsEndAtOnce()
 		{
 			int nForms = Application.OpenForms.Count;
 			typeof(frmMain).GetMethod("Main", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, new object[] { new string[] { "RTPro", "0", "7000", "a", "b", "secret" } });
@@ -37,12 +37,12 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C1_RefusedLoginSends400AndEnds()
+		public void RefusedLoginSends400AndEnds()
 		{
 			frmMain form = Host.NewForm();
 			form.InitPrjParamsWithArgs(Host.Args("wrong"));
 			form.Show();
-			Button cancel = (Button)Host.Get(form, "bynCancel");
+			Button cancel = (Button)Host.Get(form, "btnCancel");
 			Assert.True(form.ClientRectangle.Contains(cancel.Bounds));
 			Assert.Equal(22, cancel.Height);
 			Assert.True(Host.WaitFor(() => Host.Printed("web message 400 WebCom failed to connect")), Host.Output);
@@ -51,7 +51,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C1_UnreachableDacApplicationIsDisconnectedWithoutLogin()
+		public void UnreachableDacApplicationIsDisconnectedWithoutLogin()
 		{
 			frmMain form = Host.NewForm(text => text.Replace("\"AppIP\" value=\"127.0.0.1\"", "\"AppIP\" value=\"dac.invalid\""));
 			form.InitPrjParamsWithArgs(Host.Args("secret"));
@@ -63,7 +63,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C2_ServerCommandReachesTheDacApplication()
+		public void ServerCommandReachesTheDacApplication()
 		{
 			frmMain form = Host.LoggedIn();
 			WebControlServer.Program.Command("100 7");
@@ -72,7 +72,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C3_RequestedSignalBytesAreUploaded()
+		public void RequestedSignalBytesAreUploaded()
 		{
 			frmMain form = Host.LoggedIn();
 			WebControlServer.Program.Command("signals input2(t)");
@@ -82,7 +82,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C4_StatusIsUploadedOnEachUpdate()
+		public void StatusIsUploadedOnEachUpdate()
 		{
 			frmMain form = Host.LoggedIn();
 			RemotingServer.Interface.IControllerProject project = Host.Session(form).IProject;
@@ -95,7 +95,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C5_NewProjectUploadsTheSignalListAgain()
+		public void NewProjectUploadsTheSignalListAgain()
 		{
 			frmMain form = Host.LoggedIn();
 			RemotingServer.Interface.IControllerProject project = Host.Session(form).IProject;
@@ -107,7 +107,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C6_ProjectRunToEndLogsOutAndEnds()
+		public void ProjectRunToEndLogsOutAndEnds()
 		{
 			frmMain form = Host.LoggedIn();
 			string key = Host.Session(form).Key;
@@ -117,7 +117,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C7_FailedPingSends400AndEnds()
+		public void FailedPingSends400AndEnds()
 		{
 			frmMain form = Host.LoggedIn();
 			// The server's objects live in this process; the wrap is handed one that can't be
@@ -130,12 +130,12 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C8_MenuConnectsAndLogsInThroughTheDialogThenLogsOut()
+		public void MenuConnectsAndLogsInThroughTheDialogThenLogsOut()
 		{
 			frmMain form = Host.NewForm();
 			MenuItem connect = (MenuItem)Host.Get(form, "menuItem3"), login = (MenuItem)Host.Get(form, "menuItem2");
 			Assert.Same(form.Menu, connect.GetMainMenu());
-			Host.Call(form, "OnPoputControllerConnect", connect, EventArgs.Empty);
+			Host.Call(form, "OnPopupControllerConnect", connect, EventArgs.Empty);
 			Assert.False(((MenuItem)Host.Get(form, "miDisconnect")).Enabled);
 			((MenuItem)Host.Get(form, "miConnect")).PerformClick();
 			Host.Call(form, "OnPopupWebServiceLogin", login, EventArgs.Empty);
@@ -172,7 +172,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C9_ExitLogsOutAndDisconnects()
+		public void ExitLogsOutAndDisconnects()
 		{
 			frmMain form = Host.LoggedIn();
 			string key = Host.Session(form).Key;

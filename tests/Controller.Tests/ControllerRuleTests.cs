@@ -16,7 +16,7 @@ namespace Controller.Tests
 	public class ControllerRuleTests
 	{
 		[Fact]
-		public void C10_RemotingUrlIsDerivedFromTheWebServiceUrl()
+		public void RemotingUrlIsDerivedFromTheWebServiceUrl()
 		{
 			frmMain form = Host.NewForm(text => Regex.Replace(text, "url=\"[^\"]*\"", "url=\"http://w/W.rem\""));
 			Assert.Equal("http://h:81/W.rem", form.GetRemotingManagerUrlFromWebServiceURL("http://h:81/W.asmx"));
@@ -33,7 +33,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C10_ConfigDefaultsAndAppType()
+		public void ConfigDefaultsAndAppType()
 		{
 			frmMain form = Host.NewForm(text => text.Replace("<add key=\"WebServiceURL\"", "<add key=\"Other\"").Replace("<add key=\"AppIP\"", "<add key=\"Other2\"")
 				.Replace("\"AppType\" value=\"RTPRO\"", "\"AppType\" value=\"VCS\""));
@@ -45,7 +45,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C1_ArgumentsJoinASplitUrlAndSelectVcs()
+		public void ArgumentsJoinASplitUrlAndSelectVcs()
 		{
 			frmMain form = Host.NewForm();
 			form.InitPrjParamsWithArgs(new string[] { "VCS", "12", "7001", "s", "h", "pw", "http://h/My", "Service.asmx" });
@@ -61,7 +61,7 @@ namespace Controller.Tests
 		[InlineData(13, "WebCom Indicator\nApplication: RTPRO\nHardware: 0123456789012(-1)")]
 		[InlineData(14, "WebCom Indicator\nApplication:RTPRO\nHardware:01234567890123(-1)")]
 		[InlineData(16, "Application: RTPRO\nHardware: 0123456789012345(-1)")]
-		public void C1_TrayTextIsShortenedFrom64And66Characters(int nTypeLength, string expected)
+		public void TrayTextIsShortenedFrom64And66Characters(int nTypeLength, string expected)
 		{
 			frmMain form = Host.NewForm();
 			Assert.True(form.ConnectNetIntegrator());
@@ -80,7 +80,7 @@ namespace Controller.Tests
 		[InlineData(RemotingNotifyType.LOGIN_FAILED, 0, "web message 400 WebCom failed")]
 		[InlineData(RemotingNotifyType.LOGOUT, 0, "web message 300 WebCom disconnected.")]
 		[InlineData(RemotingNotifyType.EXCEPTION, 0, "web message 400 Network error.")]
-		public void C1_EachNotifyMovesTheProgressOrTellsTheDacApplicationAndEnds(RemotingNotifyType type, int nProgress, string message)
+		public void EachNotifyMovesTheProgressOrTellsTheDacApplicationAndEnds(RemotingNotifyType type, int nProgress, string message)
 		{
 			frmMain form = Host.NewForm();
 			form.Show();
@@ -95,7 +95,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C9_ANoticeFromAnotherThreadAfterTheFormsThreadEndedDoesNotBlock()
+		public void ANoticeFromAnotherThreadAfterTheFormsThreadEndedDoesNotBlock()
 		{
 			RemotingControllerCtrlWrap wrap = new RemotingControllerCtrlWrap();
 			wrap.OnNotify += delegate { };
@@ -114,7 +114,7 @@ namespace Controller.Tests
 		}
 
 		[Fact]
-		public void C2_OnlyMainId100IsSentAsACommand()
+		public void OnlyMainId100IsSentAsACommand()
 		{
 			frmMain form = Host.NewForm();
 			Assert.True(form.ConnectNetIntegrator());
@@ -134,7 +134,7 @@ namespace Controller.Tests
 	}
 
 	/// <summary>
-	/// A1: the comma-list settings store over a .config file.
+	/// The comma-list settings store over a .config file.
 	/// </summary>
 	public class AppSettingsManagerTests : IDisposable
 	{

@@ -49,8 +49,17 @@ namespace Controller.Tests
 		internal static frmMain NewForm(Func<string, string> edit = null)
 		{
 			// Takes the quit messages an earlier test's Application.Exit left, before a modal
-			// loop could.
+			// loop could: Mono's first modal loop ends on a quit still pending, so a short one
+			// runs here.
 			Application.DoEvents();
+			using (Form taker = new Form())
+			using (System.Windows.Forms.Timer close = new System.Windows.Forms.Timer())
+			{
+				close.Interval = 50;
+				close.Tick += delegate { taker.Close(); };
+				close.Start();
+				taker.ShowDialog();
+			}
 			SynchronizationContext.SetSynchronizationContext(new ThreadContext());
 			ConfigFile = Path.GetTempFileName();
 			string text = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Controller.exe.config"));

@@ -32,7 +32,7 @@ namespace Libraries.Tests
 		}
 
 		[Fact]
-		public void X1_TheCommandWrapperConnectsAndPassesCallsOn()
+		public void TheCommandWrapperConnectsAndPassesCallsOn()
 		{
 			NetICmdDouble dac = Connect<NetICmdDouble>(cmd, cmd.ConnectToServerApp);
 

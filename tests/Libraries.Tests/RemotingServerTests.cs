@@ -22,7 +22,7 @@ namespace Libraries.Tests
 		}
 
 		[Fact]
-		public void R1_AServerMessageReachesTheClientsCallbackOverride()
+		public void AServerMessageReachesTheClientsCallbackOverride()
 		{
 			Callback callback = new Callback();
 			PostMessageHandle post = callback.SubmissionCallback;

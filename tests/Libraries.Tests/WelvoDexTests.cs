@@ -22,7 +22,7 @@ namespace Libraries.Tests
 		}
 
 		[Fact]
-		public void W1_DacEventsReachTheHandlersAddedOnTheEventInterfaces()
+		public void DacEventsReachTheHandlersAddedOnTheEventInterfaces()
 		{
 			_INetISignalEvents_Event signal = new _INetISignalEvents_EventProvider(cp);
 			_INetIStatusEvents_Event status = new _INetIStatusEvents_EventProvider(cp);

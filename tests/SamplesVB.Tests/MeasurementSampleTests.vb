@@ -1,6 +1,6 @@
 Imports Measurement_Sample_VB
 
-''' <summary>M1-M8 through 004's frmMain and frmParams, on the stand-in engine.</summary>
+''' <summary>The measurement sample's frmMain and frmParams, on the stand-in engine.</summary>
 Public Class MeasurementSampleTests
     Implements IDisposable
 
@@ -30,20 +30,20 @@ Public Class MeasurementSampleTests
     End Sub
 
     <Fact>
-    Public Sub M1_StartOpensFrontEndAndFillsLists()
+    Public Sub StartOpensFrontEndAndFillsLists()
         Assert.Equal(1, f.ME4R.SystemReady)
         Assert.Equal(Joined(f.ME4R.Source.Types(1)), Joined(f.cmbTypes.Items))
         Assert.Equal(Joined(f.ME4R.DataTypes), Joined(f.cmbReqDataType.Items))
         Assert.Equal(f.cmbReqDataType.Text, f.ME4R.DataType)
         Assert.NotEqual(0, f.cmbChi.Items.Count)
-        Assert.True(f.Command2.Enabled AndAlso f.cmdStartDAC.Enabled AndAlso f.cmdStopSource.Enabled AndAlso f.cmdSetParams.Enabled)
+        Assert.True(f.cmdStartADC.Enabled AndAlso f.cmdStartDAC.Enabled AndAlso f.cmdStopSource.Enabled AndAlso f.cmdSetParams.Enabled)
     End Sub
 
     <Fact>
-    Public Sub M2_MeasurementDrawsChosenDataOfChosenChannel()
+    Public Sub MeasurementDrawsChosenDataOfChosenChannel()
         f.cmdStartDAC.PerformClick()
-        f.Command2.PerformClick()
-        Assert.False(f.Command2.Enabled OrElse f.cmdSetParams.Enabled)
+        f.cmdStartADC.PerformClick()
+        Assert.False(f.cmdStartADC.Enabled OrElse f.cmdSetParams.Enabled)
         f.cmbCrossData.SelectedIndex = 1
         f.cmbChi.SelectedIndex = 1
         Dim n = FrameNbr
@@ -51,18 +51,18 @@ Public Class MeasurementSampleTests
         Assert.Same(f.ME4R.yReal(CInt(f.cmbChi.Text)), FieldOf(f, "vData"))
         Assert.Equal(f.ME4R.MeasFrameNbr, FrameNbr)
         Assert.NotEmpty(GreenRows(f.picGraph))
-        f.Command3.PerformClick()
+        f.cmdStopADC.PerformClick()
         Pump(300)
         n = FrameNbr
         Pump(300)
         Assert.Equal(n, FrameNbr)
-        Assert.True(f.Command2.Enabled AndAlso f.cmdSetParams.Enabled)
+        Assert.True(f.cmdStartADC.Enabled AndAlso f.cmdSetParams.Enabled)
     End Sub
 
     ''' <summary>A source change comes as a frame without data: the state is shown and ReadDone
     ''' called, or the next change would not come.</summary>
     <Fact>
-    Public Sub M3_SourceStartStop_EmptyFrameShowsStateAndCallsReadDone()
+    Public Sub SourceStartStop_EmptyFrameShowsStateAndCallsReadDone()
         f.cmdStartDAC.PerformClick()
         Dim sOn = f.lblState.Text
         Assert.Null(FieldOf(f, "vData"))
@@ -73,13 +73,13 @@ Public Class MeasurementSampleTests
     End Sub
 
     <Fact>
-    Public Sub M4_WaveTypeComboSetsSourceType()
+    Public Sub WaveTypeComboSetsSourceType()
         f.cmbTypes.SelectedIndex = 2
         Assert.Equal(f.cmbTypes.Text, f.ME4R.Source.Type(1))
     End Sub
 
     <Fact>
-    Public Sub M5_ParamsShowEngineAndApplyInputAtOnce()
+    Public Sub ParamsShowEngineAndApplyInputAtOnce()
         Dim sBlock = "", sCoupling = ""
         WithParams(Sub(p)
                        sBlock = p.CmbBlockSize.Text
@@ -98,7 +98,7 @@ Public Class MeasurementSampleTests
     End Sub
 
     <Fact>
-    Public Sub M5_OkWritesSetupAndAverage_CancelOrANumberThatIsNoneLeavesThem()
+    Public Sub OkWritesSetupAndAverage_CancelOrANumberThatIsNoneLeavesThem()
         Dim sBefore = "", sMessage = "", bOpen = False
         Dim change = Sub(p As frmParams)
                          PickNext(p.CmbBlockSize)
@@ -130,16 +130,16 @@ Public Class MeasurementSampleTests
     End Sub
 
     <Fact>
-    Public Sub M1_OnlyEnabledInputsAreListed()
+    Public Sub OnlyEnabledInputsAreListed()
         For i = 1 To f.ME4R.NumberOfInputs
             f.ME4R.Input.Enable(i) = If(i = 1 OrElse i = 4, 1, 0)
         Next
-        f.Command2.PerformClick()
+        f.cmdStartADC.PerformClick()
         Assert.Equal("1,4", Joined(f.cmbChi.Items))
     End Sub
 
     <Fact>
-    Public Sub M5_RangeIsMatchedWithin0001()
+    Public Sub RangeIsMatchedWithin0001()
         f.ME4R.Input.Range(1) = 0.316
         Assert.NotEqual(0.316, f.ME4R.Input.Range(1))
         Dim sRange = ""
@@ -148,23 +148,23 @@ Public Class MeasurementSampleTests
     End Sub
 
     <Fact>
-    Public Sub M6_HelpShowsMessage()
+    Public Sub HelpShowsMessage()
         Assert.StartsWith("This application demonstrates how to set up measurments", MessageOf(AddressOf f.CmdHelp.PerformClick))
     End Sub
 
     <Fact>
-    Public Sub M7_EngineErrorShowsCodeAndText()
+    Public Sub EngineErrorShowsCodeAndText()
         AssertShowsError(f.ME4R, Sub() f.ME4R.Input.Range(1) = 99)
     End Sub
 
     <Fact>
-    Public Sub M8_MeasEndedEnablesStartAndParams()
+    Public Sub MeasEndedEnablesStartAndParams()
         f.ME4R.Average.Type = "Linear"
         f.ME4R.Average.Number = 3
-        f.Command2.PerformClick()
-        Assert.True(WaitFor(Function() f.Command2.Enabled))
+        f.cmdStartADC.PerformClick()
+        Assert.True(WaitFor(Function() f.cmdStartADC.Enabled))
         Assert.Equal(3, FrameNbr)
         Assert.True(f.cmdSetParams.Enabled)
-        Assert.False(f.Command3.Enabled)
+        Assert.False(f.cmdStopADC.Enabled)
     End Sub
 End Class

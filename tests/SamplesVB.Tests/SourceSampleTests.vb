@@ -1,6 +1,6 @@
 Imports Source_Sample_VB
 
-''' <summary>S1-S6 through 006's frmMain, on the stand-in engine.</summary>
+''' <summary>The source sample's frmMain, on the stand-in engine.</summary>
 Public Class SourceSampleTests
     Implements IDisposable
 
@@ -17,7 +17,7 @@ Public Class SourceSampleTests
     End Sub
 
     <Fact>
-    Public Sub S1_StartGetsSourceParameters()
+    Public Sub StartGetsSourceParameters()
         Assert.Equal(1, e.SystemReady)
         Assert.Equal(Joined(e.Source.Types(1)), Joined(f.cmbTypes.Items))
         Assert.Equal(e.Source.Type(1), f.cmbTypes.Text)
@@ -29,7 +29,7 @@ Public Class SourceSampleTests
     End Sub
 
     <Fact>
-    Public Sub S2_SetThenGetParameters_TextThatIsNoNumberSendsNothing()
+    Public Sub SetThenGetParameters_TextThatIsNoNumberSendsNothing()
         f.cmbTypes.SelectedIndex = 2
         f.Amplitude.Text = "2.5"
         f.SinFreq.Text = "60"
@@ -47,19 +47,19 @@ Public Class SourceSampleTests
     End Sub
 
     <Fact>
-    Public Sub S3_SourceStartStopShowsState()
+    Public Sub SourceStartStopShowsState()
         f.cmdStartDAC.PerformClick()
-        Dim sOn = f.Label1.Text
+        Dim sOn = f.lblState.Text
         Assert.Equal(e.Source.State(1), sOn)
         f.cmdStopDAC.PerformClick()
-        Assert.Equal(e.Source.State(1), f.Label1.Text)
-        Assert.NotEqual(sOn, f.Label1.Text)
+        Assert.Equal(e.Source.State(1), f.lblState.Text)
+        Assert.NotEqual(sOn, f.lblState.Text)
     End Sub
 
     ''' <summary>The trace spans +-Range/EUScale: a sine of a tenth of the range keeps to the
     ''' middle fifth of the graph.</summary>
     <Fact>
-    Public Sub S4_MeasurementDrawsChannel1ScaledToRange()
+    Public Sub MeasurementDrawsChannel1ScaledToRange()
         e.Input.Range(1) = 10
         f.Amplitude.Text = CStr(e.Input.Range(1) * e.Input.EUScale(1) / 10)
         f.cmbTypes.SelectedIndex = 0
@@ -72,18 +72,18 @@ Public Class SourceSampleTests
         Dim rows = GreenRows(f.picGraph), h = f.picGraph.Height
         Assert.InRange(rows.Min(), CInt(h * 0.4), h \ 2)
         Assert.InRange(rows.Max(), h \ 2, CInt(h * 0.6))
-        Assert.Equal(e.Source.State(1), f.Label1.Text)
+        Assert.Equal(e.Source.State(1), f.lblState.Text)
         f.cmdStopADC.PerformClick()
         AssertFramesStopped(f)
     End Sub
 
     <Fact>
-    Public Sub S5_HelpShowsMessage()
-        Assert.StartsWith("This application demonstrates how to control the Dordarel front end source.", MessageOf(AddressOf f.Command1.PerformClick))
+    Public Sub HelpShowsMessage()
+        Assert.StartsWith("This application demonstrates how to control the Dordarel front end source.", MessageOf(AddressOf f.CmdHelp.PerformClick))
     End Sub
 
     <Fact>
-    Public Sub S6_EngineErrorShowsCodeAndText()
+    Public Sub EngineErrorShowsCodeAndText()
         f.Amplitude.Text = "-1"
         AssertShowsError(e, AddressOf f.btnSet.PerformClick)
     End Sub

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Throughput_Sample_VB
 
-''' <summary>T1-T7 through 007's frmMain, on the stand-in engine.</summary>
+''' <summary>The throughput sample's frmMain, on the stand-in engine.</summary>
 Public Class ThroughputSampleTests
     Implements IDisposable
 
@@ -28,7 +28,7 @@ Public Class ThroughputSampleTests
     End Function
 
     <Fact>
-    Public Sub T1_StartSwitchesThroughputOnAndShowsParameters()
+    Public Sub StartSwitchesThroughputOnAndShowsParameters()
         Assert.Equal(1, e.Thruput.Enable)
         Assert.True(f.EnLWR.Checked)
         Assert.Equal(Joined(e.Thruput.FileFormats), Joined(f.cmbTypes.Items))
@@ -38,7 +38,7 @@ Public Class ThroughputSampleTests
     End Sub
 
     <Fact>
-    Public Sub T2_SetThenGetParameters()
+    Public Sub SetThenGetParameters()
         f.cmbTypes.SelectedIndex = 1
         f.EnLWR.CheckState = CheckState.Unchecked
         f.RecTime.Text = "3"
@@ -53,7 +53,7 @@ Public Class ThroughputSampleTests
     End Sub
 
     <Fact>
-    Public Sub T3_MeasurementShowsChannel1TraceUntilStop()
+    Public Sub MeasurementShowsChannel1TraceUntilStop()
         f.EnLWR.CheckState = CheckState.Unchecked
         Dim v = FirstFrame()
         Assert.Same(e.yData(1), v)
@@ -63,7 +63,7 @@ Public Class ThroughputSampleTests
     End Sub
 
     <Fact>
-    Public Sub T4_RecordDoneStopsAndShowsMessage()
+    Public Sub RecordDoneStopsAndShowsMessage()
         f.RecTime.Text = "1"
         f.FileFolder.Text = sDir
         f.cmbTypes.SelectedIndex = 0
@@ -76,7 +76,7 @@ Public Class ThroughputSampleTests
     End Sub
 
     <Fact>
-    Public Sub T5_SourceStartStopReachesChannel1()
+    Public Sub SourceStartStopReachesChannel1()
         f.EnLWR.CheckState = CheckState.Unchecked
         FirstFrame()
         f.cmdStartDAC.PerformClick()
@@ -87,12 +87,12 @@ Public Class ThroughputSampleTests
     End Sub
 
     <Fact>
-    Public Sub T6_HelpShowsMessage()
+    Public Sub HelpShowsMessage()
         Assert.StartsWith("This sample application demonstrates the implementation of throughputting", MessageOf(AddressOf f.CmdHelp.PerformClick))
     End Sub
 
     <Fact>
-    Public Sub T7_EngineErrorShowsCodeAndText()
+    Public Sub EngineErrorShowsCodeAndText()
         f.FileFolder.Text = Path.Combine(sDir, "none")
         AssertShowsError(e, AddressOf f.btnSet.PerformClick)
     End Sub
